@@ -1,0 +1,157 @@
+Imports System.IO
+
+Module Functions
+
+    ''' <summary>
+    ''' Deletes an existing target only when the source is also present, so a file renamed earlier
+    ''' is kept if there is nothing to replace it. path1 must end with a separator because names are
+    ''' appended directly. All errors are swallowed.
+    ''' </summary>
+    Sub Rename_Start(path1 As String, oldfilename As String, newfilename As String)
+        Try
+            If My.Computer.FileSystem.FileExists(path1 & newfilename) And My.Computer.FileSystem.FileExists(path1 & oldfilename) Then
+                My.Computer.FileSystem.DeleteFile(path1 & newfilename)
+            End If
+        Catch ex As Exception
+
+        End Try
+
+        Try
+            If My.Computer.FileSystem.FileExists(path1 & oldfilename) Then
+                My.Computer.FileSystem.RenameFile(path1 & oldfilename, newfilename)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Never overwrites an existing backup, so a rerun keeps the first copy taken.
+    ''' Startup.Backup_Directory_Path and source_path must end with a separator.
+    ''' </summary>
+    Sub Backup_start(filename As String, source_path As String, backupfoldername As String)
+        Try
+            If Not My.Computer.FileSystem.DirectoryExists(Startup.Backup_Directory_Path & backupfoldername) Then
+                My.Computer.FileSystem.CreateDirectory(Startup.Backup_Directory_Path & backupfoldername)
+            End If
+        Catch ex As Exception
+        End Try
+        Try
+            If My.Computer.FileSystem.FileExists(Startup.Backup_Directory_Path & backupfoldername & "\" & filename) Then
+            Else
+                If My.Computer.FileSystem.FileExists(source_path & filename) Then
+                    My.Computer.FileSystem.CopyFile(source_path & filename, Startup.Backup_Directory_Path & backupfoldername & "\" & filename)
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Sub Re_Registry_dll_files(path1 As String)
+        Try
+            ' path1 is passed unquoted, so a path with spaces must arrive already quoted. Shell
+            ' does not wait, so these three commands may run at the same time.
+            Shell("regsvr32.exe /s " & path1, vbHide)
+        Catch ex As Exception
+        End Try
+        Try
+            Shell("Msiexec /unregserver", vbHide)
+        Catch ex As Exception
+        End Try
+        Try
+            Shell("Msiexec /regserver", vbHide)
+        Catch ex As Exception
+        End Try
+    End Sub
+    Sub Add_Registry_entries_by_command_line()
+        Try
+            ' sc needs a space after each "=", as in "depend= RPCSS".
+            Shell("sc config spooler depend= RPCSS", vbHide)
+        Catch ex As Exception
+        End Try
+        Try
+            Shell("sc config spooler type= own", vbHide)
+        Catch ex As Exception
+        End Try
+        Try
+            Shell("sc config spooler start= auto", vbHide)
+        Catch ex As Exception
+
+        End Try
+        ' START Spooler REGISTRY KEY
+        Try
+            ' 0x10 is the own-process service type, matching "type= own" above.
+            Shell("Reg add HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\services\Spooler /v Type /t REG_DWORD /d 0x00000010 /f", vbHide)
+        Catch ex As Exception
+        End Try
+        Try
+            Shell("Reg add HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\services\Spooler /v DependOnService /t REG_MULTI_SZ /d RPCSS /f", vbHide)
+        Catch ex As Exception
+        End Try
+    End Sub
+    Sub Delay(ByVal dblSecs As Double)
+        Try
+            ' The end time is about one second plus dblSecs from now; DoEvents keeps the form
+            ' responsive during the wait.
+            Dim Redball As DateTime = Now.AddSeconds(1 / 24 / 60 / 60)
+            Dim xxx As DateTime = (Now.AddSeconds(1 / 24 / 60 / 60).AddSeconds(dblSecs))
+
+            Do Until Now > xxx
+                Application.DoEvents()
+            Loop
+
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Public Sub delete_file(fullfilename As String)
+        Try
+            Kill(fullfilename)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private files_list() As String
+    Public Sub delete_all_files_in_a_directory(directory_path As String)
+        Try
+            ' On failure the list is empty, so the loop below runs zero times.
+            files_list = Directory.GetFiles(directory_path, "*.*")
+        Catch ex As Exception
+            files_list = New String() {}
+        End Try
+        For i = 0 To files_list.Length - 1
+            Try
+                Kill(files_list(i))
+            Catch ex As Exception
+            End Try
+        Next
+        Dim input As String
+        Try
+            ' directory_path must end with "\" because the pattern is appended directly.
+            input = """" & directory_path & "*.*" & """"
+            Shell("del " & input & "/f /q", vbMinimizedFocus)
+        Catch ex As Exception
+        End Try
+    End Sub
+    Public Sub delete_folder(fullfolderpath As String)
+        Try
+            Directory.Delete(fullfolderpath, True)
+        Catch ex As Exception
+            ' Paths that could not be removed are collected in remainsdeletefolders.
+            remainsdeletefolders.Add(fullfolderpath)
+        End Try
+    End Sub
+    Public Sub make_dir_if_not_exist(path1 As String)
+        Try
+            If Not My.Computer.FileSystem.DirectoryExists(path1) Then
+                My.Computer.FileSystem.CreateDirectory(path1)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    Public Sub make_startup_reg(VARIABLE As String)
+        Try
+            ' RunOnce values run once at this user's next logon.
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", "PSRT", VARIABLE)
+        Catch ex As Exception
+        End Try
+    End Sub
+End Module
