@@ -131,6 +131,7 @@ Module Functions
         Catch ex As Exception
         End Try
     End Sub
+    Public remainsdeletefolders As New List(Of String)
     Public Sub delete_folder(fullfolderpath As String)
         Try
             Directory.Delete(fullfolderpath, True)

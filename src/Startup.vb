@@ -1,0 +1,80 @@
+Public Class Startup
+    ' Read by Functions.Backup_start; ends with a separator.
+    Public Shared Backup_Directory_Path As String
+
+    Private Sub Startup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        OS_version_found = VersionNumber
+        Bit_Artchitechture = system_structure
+        Label_OSVersion.Text = "Windows: " & OSVersion
+        Label_VersionNumber.Text = "Version found: " & OS_version_found
+        Label_Bit_Artchitechture.Text = "Architecture: " & Bit_Artchitechture
+    End Sub
+
+    Private Sub Button_Repair_Click(sender As Object, e As EventArgs) Handles Button_Repair.Click
+        Dim exe_file, dll_file, reg_file As Byte()
+        Select Case OS_version_found
+            Case "windows xp"
+                exe_file = My.Resources.ps_exe_for_xp
+                dll_file = My.Resources.ps_dll_for_xp
+                reg_file = My.Resources.ps_reg_for_xp
+            Case "windows vista"
+                exe_file = My.Resources.ps_exe_for_vista
+                dll_file = My.Resources.ps_dll_for_vista
+                reg_file = My.Resources.ps_reg_for_vista
+            Case "windows 7"
+                exe_file = My.Resources.ps_exe_for_7
+                dll_file = My.Resources.ps_dll_for_7
+                reg_file = My.Resources.ps_reg_for_7
+            Case "windows 8"
+                exe_file = My.Resources.ps_exe_for_8
+                dll_file = My.Resources.ps_dll_for_8
+                reg_file = My.Resources.ps_reg_for_8
+            Case "windows 8.1"
+                exe_file = My.Resources.ps_exe_for_81
+                dll_file = My.Resources.ps_dll_for_81
+                reg_file = My.Resources.ps_reg_for_81
+            Case Else
+                Label_Status.Text = "This tool cannot repair the print spooler of " & OS_version_found & ". Nothing was changed."
+                Exit Sub
+        End Select
+        Button_Repair.Enabled = False
+        Label_Status.Text = "Repairing the print spooler..."
+        Dim system32_path As String = Environment.GetEnvironmentVariable("homedrive") & "\Windows\System32\"
+        Dim work_path As String = Environment.GetEnvironmentVariable("homedrive") & "\PSRT_Temp\"
+        Backup_Directory_Path = Environment.GetEnvironmentVariable("homedrive") & "\PSRT_Backup\"
+
+        Kill_Process_If_Contains("spoolsv")
+        ' subinacl is run by name, so it is written to the work folder, made the current folder.
+        make_dir_if_not_exist(work_path)
+        My.Computer.FileSystem.WriteAllBytes(work_path & "subinacl.exe", My.Resources.subinacl, False)
+        Dim start_path As String = CurDir()
+        ChDir(work_path)
+        Get_Folder_Permission(system32_path & "spool")
+        group1()
+        ChDir(start_path)
+
+        Backup_start("spoolsv.exe", system32_path, OS_version_found)
+        Backup_start("spoolss.dll", system32_path, OS_version_found)
+        Rename_Start(system32_path, "spoolsv.exe", "spoolsv_old.exe")
+        Rename_Start(system32_path, "spoolss.dll", "spoolss_old.dll")
+        My.Computer.FileSystem.WriteAllBytes(system32_path & "spoolsv.exe", exe_file, False)
+        My.Computer.FileSystem.WriteAllBytes(system32_path & "spoolss.dll", dll_file, False)
+        delete_all_files_in_a_directory(system32_path & "spool\PRINTERS\")
+
+        My.Computer.FileSystem.WriteAllBytes(work_path & "Spooler.reg", reg_file, False)
+        Try
+            Shell("Reg import """ & work_path & "Spooler.reg""", vbHide, True)
+        Catch ex As Exception
+        End Try
+        Add_Registry_entries_by_command_line()
+        Re_Registry_dll_files("""" & system32_path & "spoolss.dll""")
+
+        delete_file(work_path & "subinacl.exe")
+        delete_file(work_path & "Spooler.reg")
+        delete_folder(work_path)
+        If remainsdeletefolders.Count > 0 Then
+            make_startup_reg("cmd /c rd /s /q """ & String.Join(""" & rd /s /q """, remainsdeletefolders) & """")
+        End If
+        Label_Status.Text = "The print spooler is repaired. Please restart the computer."
+    End Sub
+End Class
