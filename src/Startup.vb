@@ -11,32 +11,15 @@ Public Class Startup
     End Sub
 
     Private Sub Button_Repair_Click(sender As Object, e As EventArgs) Handles Button_Repair.Click
-        Dim exe_file, dll_file, reg_file As Byte()
-        Select Case OS_version_found
-            Case "windows xp"
-                exe_file = My.Resources.ps_exe_for_xp
-                dll_file = My.Resources.ps_dll_for_xp
-                reg_file = My.Resources.ps_reg_for_xp
-            Case "windows vista"
-                exe_file = My.Resources.ps_exe_for_vista
-                dll_file = My.Resources.ps_dll_for_vista
-                reg_file = My.Resources.ps_reg_for_vista
-            Case "windows 7"
-                exe_file = My.Resources.ps_exe_for_7
-                dll_file = My.Resources.ps_dll_for_7
-                reg_file = My.Resources.ps_reg_for_7
-            Case "windows 8"
-                exe_file = My.Resources.ps_exe_for_8
-                dll_file = My.Resources.ps_dll_for_8
-                reg_file = My.Resources.ps_reg_for_8
-            Case "windows 8.1"
-                exe_file = My.Resources.ps_exe_for_81
-                dll_file = My.Resources.ps_dll_for_81
-                reg_file = My.Resources.ps_reg_for_81
-            Case Else
-                Label_Status.Text = "This tool cannot repair the print spooler of " & OS_version_found & ". Nothing was changed."
-                Exit Sub
-        End Select
+        ' Only xp, vista, 7, 8 and 8.1 have resources, named after the version: "windows 8.1" gives "81".
+        Dim resource_name As String = OS_version_found.Replace("windows ", "").Replace(".", "")
+        Dim exe_file As Byte() = My.Resources.ResourceManager.GetObject("ps_exe_for_" & resource_name)
+        If exe_file Is Nothing Then
+            Label_Status.Text = "This tool cannot repair the print spooler of " & OS_version_found & ". Nothing was changed."
+            Exit Sub
+        End If
+        Dim dll_file As Byte() = My.Resources.ResourceManager.GetObject("ps_dll_for_" & resource_name)
+        Dim reg_file As Byte() = My.Resources.ResourceManager.GetObject("ps_reg_for_" & resource_name)
         Button_Repair.Enabled = False
         Label_Status.Text = "Repairing the print spooler..."
         Dim system32_path As String = Environment.GetEnvironmentVariable("homedrive") & "\Windows\System32\"

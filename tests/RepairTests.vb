@@ -43,27 +43,27 @@ Public Class RepairTests
 
     <Fact>
     Public Sub Start_shows_the_windows_found()
-        Using window As Startup = OpenWindow("Windows 8.1 Pro")
-            Assert.Equal("Windows: Windows 8.1 Pro", window.Label_OSVersion.Text)
-            Assert.Equal("Version found: windows 8.1", window.Label_VersionNumber.Text)
+        Using window As Startup = OpenWindow("Windows 7 Professional")
+            Assert.Equal("Windows: Windows 7 Professional", window.Label_OSVersion.Text)
+            Assert.Equal("Version found: windows 7", window.Label_VersionNumber.Text)
             Assert.Equal("Architecture: x64", window.Label_Bit_Artchitechture.Text)
-            Assert.Equal("windows 8.1", OS_version_found)
+            Assert.Equal("windows 7", OS_version_found)
             Assert.Equal("x64", Bit_Artchitechture)
         End Using
     End Sub
 
     <Fact>
     Public Sub Repair_replaces_the_spooler_files_and_restores_the_service()
-        Using window As Startup = OpenWindow("Windows 7 Professional")
+        Using window As Startup = OpenWindow("Windows 8.1 Pro")
             window.Button_Repair.PerformClick()
             Assert.Equal("The print spooler is repaired. Please restart the computer.", window.Label_Status.Text)
         End Using
         ' The stand-in tools that Shell does not wait for end within two seconds.
         Threading.Thread.Sleep(2500)
-        Assert.StartsWith("Placeholder for spoolsv.exe of Windows 7:", File.ReadAllText(Path.Combine(system32, "spoolsv.exe")))
-        Assert.StartsWith("Placeholder for spoolss.dll of Windows 7:", File.ReadAllText(Path.Combine(system32, "spoolss.dll")))
+        Assert.StartsWith("Placeholder for spoolsv.exe of Windows 8.1:", File.ReadAllText(Path.Combine(system32, "spoolsv.exe")))
+        Assert.StartsWith("Placeholder for spoolss.dll of Windows 8.1:", File.ReadAllText(Path.Combine(system32, "spoolss.dll")))
         Assert.Equal("old spoolsv.exe", File.ReadAllText(Path.Combine(system32, "spoolsv_old.exe")))
-        Assert.Equal("old spoolss.dll", File.ReadAllText(Path.Combine(drive, "PSRT_Backup", "windows 7", "spoolss.dll")))
+        Assert.Equal("old spoolss.dll", File.ReadAllText(Path.Combine(drive, "PSRT_Backup", "windows 8.1", "spoolss.dll")))
         Assert.Empty(Directory.GetFiles(printers))
         Assert.False(Directory.Exists(Path.Combine(drive, "PSRT_Temp")))
         Dim calls As String = File.ReadAllText(Path.Combine(drive, "calls.log"))
