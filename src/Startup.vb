@@ -22,9 +22,10 @@ Public Class Startup
         Dim reg_file As Byte() = My.Resources.ResourceManager.GetObject("ps_reg_for_" & resource_name)
         Button_Repair.Enabled = False
         Label_Status.Text = "Repairing the print spooler..."
-        Dim system32_path As String = Environment.GetEnvironmentVariable("homedrive") & "\Windows\System32\"
-        Dim work_path As String = Environment.GetEnvironmentVariable("homedrive") & "\PSRT_Temp\"
-        Backup_Directory_Path = Environment.GetEnvironmentVariable("homedrive") & "\PSRT_Backup\"
+        Dim homedrive As String = Environment.GetEnvironmentVariable("homedrive")
+        Dim system32_path As String = homedrive & "\Windows\System32\"
+        Dim work_path As String = homedrive & "\PSRT_Temp\"
+        Backup_Directory_Path = homedrive & "\PSRT_Backup\"
 
         Kill_Process_If_Contains("spoolsv")
         ' subinacl is run by name, so it is written to the work folder, made the current folder.
