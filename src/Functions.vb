@@ -127,7 +127,8 @@ Module Functions
         Try
             ' directory_path must end with "\" because the pattern is appended directly.
             input = """" & directory_path & "*.*" & """"
-            Shell("del " & input & "/f /q", vbMinimizedFocus)
+            ' del is built into cmd, not a program of its own, so cmd runs it.
+            Shell("cmd /c del " & input & "/f /q", vbMinimizedFocus)
         Catch ex As Exception
         End Try
     End Sub

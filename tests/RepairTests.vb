@@ -92,7 +92,7 @@ Public Class RepairTests
     <InlineData("Windows 7 Ultimate", "AMD64 Family 16", "windows 7", "x64")>
     <InlineData("Windows 8 Pro", "Intel64 Family 6", "windows 8", "x64")>
     <InlineData("Windows Server 2008 R2 Enterprise", "Intel64 Family 6", "windows 2008", "x64")>
-    <InlineData("Windows Vista", "Intel64 Family 6", "Unknown", "x64")>
+    <InlineData("Microsoft Windows XP", "x86 Family 6 Model 15", "windows xp", "x86")>
     <InlineData(Nothing, "Intel64 Family 6", "Unknown", "x64")>
     Public Sub VersionNumber_and_system_structure_read_the_registry(productname As String, identifier As String, version As String, architecture As String)
         SetWindows(productname, identifier)
