@@ -4,21 +4,21 @@ Module Functions
 
     ''' <summary>
     ''' Deletes an existing target only when the source is also present, so a file renamed earlier
-    ''' is kept if there is nothing to replace it. path1 must end with a separator because names are
-    ''' appended directly. All errors are swallowed.
+    ''' is kept if there is nothing to replace it. folder_path must end with a separator because names
+    ''' are appended directly. All errors are swallowed.
     ''' </summary>
-    Sub Rename_Start(path1 As String, oldfilename As String, newfilename As String)
+    Sub Rename_Start(folder_path As String, oldfilename As String, newfilename As String)
         Try
-            If My.Computer.FileSystem.FileExists(path1 & newfilename) And My.Computer.FileSystem.FileExists(path1 & oldfilename) Then
-                My.Computer.FileSystem.DeleteFile(path1 & newfilename)
+            If My.Computer.FileSystem.FileExists(folder_path & newfilename) And My.Computer.FileSystem.FileExists(folder_path & oldfilename) Then
+                My.Computer.FileSystem.DeleteFile(folder_path & newfilename)
             End If
         Catch ex As Exception
 
         End Try
 
         Try
-            If My.Computer.FileSystem.FileExists(path1 & oldfilename) Then
-                My.Computer.FileSystem.RenameFile(path1 & oldfilename, newfilename)
+            If My.Computer.FileSystem.FileExists(folder_path & oldfilename) Then
+                My.Computer.FileSystem.RenameFile(folder_path & oldfilename, newfilename)
             End If
         Catch ex As Exception
         End Try
@@ -45,11 +45,11 @@ Module Functions
 
         End Try
     End Sub
-    Sub Re_Registry_dll_files(path1 As String)
+    Sub Re_Registry_dll_files(dll_path As String)
         Try
-            ' path1 is passed unquoted, so a path with spaces must arrive already quoted. Shell
+            ' dll_path is passed unquoted, so a path with spaces must arrive already quoted. Shell
             ' does not wait, so these three commands may run at the same time.
-            Shell("regsvr32.exe /s " & path1, vbHide)
+            Shell("regsvr32.exe /s " & dll_path, vbHide)
         Catch ex As Exception
         End Try
         Try
@@ -89,12 +89,10 @@ Module Functions
     End Sub
     Sub Delay(ByVal dblSecs As Double)
         Try
-            ' The end time is about one second plus dblSecs from now; DoEvents keeps the form
-            ' responsive during the wait.
-            Dim Redball As DateTime = Now.AddSeconds(1 / 24 / 60 / 60)
-            Dim xxx As DateTime = (Now.AddSeconds(1 / 24 / 60 / 60).AddSeconds(dblSecs))
+            ' The end time is dblSecs from now; DoEvents keeps the form responsive during the wait.
+            Dim end_time As DateTime = Now.AddSeconds(dblSecs)
 
-            Do Until Now > xxx
+            Do Until Now > end_time
                 Application.DoEvents()
             Loop
 
@@ -141,18 +139,18 @@ Module Functions
             remainsdeletefolders.Add(fullfolderpath)
         End Try
     End Sub
-    Public Sub make_dir_if_not_exist(path1 As String)
+    Public Sub make_dir_if_not_exist(folder_path As String)
         Try
-            If Not My.Computer.FileSystem.DirectoryExists(path1) Then
-                My.Computer.FileSystem.CreateDirectory(path1)
+            If Not My.Computer.FileSystem.DirectoryExists(folder_path) Then
+                My.Computer.FileSystem.CreateDirectory(folder_path)
             End If
         Catch ex As Exception
         End Try
     End Sub
-    Public Sub make_startup_reg(VARIABLE As String)
+    Public Sub make_startup_reg(command As String)
         Try
             ' RunOnce values run once at this user's next logon.
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", "PSRT", VARIABLE)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce", "PSRT", command)
         Catch ex As Exception
         End Try
     End Sub
