@@ -3,7 +3,7 @@ Module Get_Permissions
     ''' Files are handled first, then subfolders ("spool\*"), then the files inside them, then the
     ''' service key. Each step waits for subinacl to exit before the next.
     ''' </summary>
-    Public Sub group1()
+    Public Sub Get_Spooler_Permissions()
         Get_file_Permission(Environment.GetEnvironmentVariable("homedrive") & "\Windows\System32\spoolsv.exe")
         Get_file_Permission(Environment.GetEnvironmentVariable("homedrive") & "\Windows\System32\spoolss.dll")
         Get_subFolders_Permission(Environment.GetEnvironmentVariable("homedrive") & "\Windows\System32\spool\*")
@@ -98,23 +98,16 @@ Module Get_Permissions
     ''' </summary>
     Private Sub wait_until_finished(process_name As String)
 
-        Dim still_going As Boolean = True
         Do While True
             Dim found As Boolean = False
-            still_going = False
 
             For Each P In Process.GetProcesses()
-                If P.ProcessName.ToLower.ToString.Contains(process_name) Then
+                If P.ProcessName.ToLower.Contains(process_name) Then
                     found = True
                     Exit For
                 End If
             Next
-            If found = True Then
-                still_going = True
-            Else
-                still_going = False
-            End If
-            If still_going = False Then
+            If found = False Then
                 Exit Do
             End If
             Delay(1)
@@ -126,11 +119,11 @@ Module Get_Permissions
         Else
             Try
                 For Each P As Process In Process.GetProcesses()
-                    If P.ProcessName.ToLower.ToString.Contains(Process_Name.ToLower) Then
+                    If P.ProcessName.ToLower.Contains(Process_Name.ToLower) Then
                         Try
                             ' Every process sharing the matched name is killed. An access or exit
                             ' error skips the rest of that group.
-                            For Each P2 As Process In Process.GetProcessesByName(P.ProcessName.ToString)
+                            For Each P2 As Process In Process.GetProcessesByName(P.ProcessName)
                                 P2.Kill()
                             Next
                         Catch ex As Exception

@@ -34,7 +34,7 @@ Public Class Startup
         Dim start_path As String = CurDir()
         ChDir(work_path)
         Get_Folder_Permission(system32_path & "spool")
-        group1()
+        Get_Spooler_Permissions()
         ChDir(start_path)
 
         Backup_start("spoolsv.exe", system32_path, OS_version_found)
