@@ -1,11 +1,10 @@
 Imports Microsoft.Win32
-Imports Microsoft.VisualBasic.ApplicationServices
 Module OScheck
 
     Public ReadOnly Property OSVersion() As String
         Get
             ' Returns "Unknown" only when the key itself is missing.
-            Using regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\Microsoft\\Windows NT\\CurrentVersion")
+            Using regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion")
                 If regKey Is Nothing Then
                     Return "Unknown"
                 Else

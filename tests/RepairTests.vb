@@ -27,9 +27,9 @@ Public Class RepairTests
     ' OScheck opens the key with doubled separators, which Mono keeps apart from single ones.
     Private Shared Sub SetWindows(productname As String, identifier As String)
         If productname Is Nothing Then
-            Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\\Microsoft\\Windows NT\\CurrentVersion", False)
+            Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft\Windows NT\CurrentVersion", False)
         Else
-            Registry.LocalMachine.CreateSubKey("SOFTWARE\\Microsoft\\Windows NT\\CurrentVersion").SetValue("productname", productname)
+            Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion").SetValue("productname", productname)
         End If
         Registry.LocalMachine.CreateSubKey("Hardware\Description\System\CentralProcessor\0").SetValue("Identifier", identifier)
     End Sub
