@@ -24,7 +24,6 @@ Public Class RepairTests
         Environment.SetEnvironmentVariable("PSRT_STUB_LOG", Path.Combine(drive, "calls.log"))
     End Sub
 
-    ' OScheck opens the key with doubled separators, which Mono keeps apart from single ones.
     Private Shared Sub SetWindows(productname As String, identifier As String)
         If productname Is Nothing Then
             Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft\Windows NT\CurrentVersion", False)
